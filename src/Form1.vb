@@ -43,7 +43,6 @@ Public Class Form1
         End If
 
         Call SaveSettings()
-        Application.Exit()
 
     End Sub
 
@@ -162,8 +161,8 @@ Public Class Form1
         ' configure save file dialog box
         SaveFileDialog1.FileName = "" ' default file name
         SaveFileDialog1.Filter = "JPEG file|*.jpg" ' filter files by extension
-        SaveFileDialog1.Filter += "|Graphics Interchange Format (image)|*.gif" ' add to filter
         SaveFileDialog1.Filter += "|Graphics Interchange Format (movie)|*.gif" ' add to filter
+        SaveFileDialog1.Filter += "|Graphics Interchange Format (image)|*.gif" ' add to filter
         SaveFileDialog1.Filter += "|Windows Bitmap|*.bmp" ' add to filter
         SaveFileDialog1.Filter += "|Portable Network Graphics|*.png" ' add to filter
         SaveFileDialog1.Filter += "|Tag Image File Format|*.tif" ' add to filter
@@ -296,7 +295,7 @@ Public Class Form1
             End Using
 
             Try
-                PictureBox1.Image = Image.FromFile(Application.StartupPath & "\tempa" & numMOV.ToString & ".gif")
+                PictureBox1.Image = Image.FromFile(Path.Combine(Application.StartupPath, "tempa" & numMOV.ToString & ".gif"))
             Catch
                 ToolStripStatusLabel1.Text = fileName
                 MsgBox("Error!")
