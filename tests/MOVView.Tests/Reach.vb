@@ -34,10 +34,10 @@ Module Reach
     End Sub
 
     ''' <summary>
-    ''' Answers the next modal dialog: a file dialog gets fileName and the file type typeIndex, then
+    ''' Answers the next modal dialog: a file dialog gets fileName and the file type whose name holds fileType, then
     ''' the button with the text buttonText is clicked. LastCaption and LastMessage keep what it showed.
     ''' </summary>
-    Sub Answer(buttonText As String, Optional fileName As String = Nothing, Optional typeIndex As Integer = -1)
+    Sub Answer(buttonText As String, Optional fileName As String = Nothing, Optional fileType As String = Nothing)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick,
             Sub()
@@ -48,9 +48,9 @@ Module Reach
                 ' Mono's message box keeps its text in this field.
                 LastMessage = CStr(dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(dialog))
                 Dim controls = AllControls(dialog)
-                For Each box In controls.OfType(Of ComboBox)()
+                For Each box In controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox))
                     If box.DropDownStyle = ComboBoxStyle.DropDownList Then
-                        If typeIndex >= 0 Then box.SelectedIndex = typeIndex
+                        If fileType IsNot Nothing Then box.SelectedItem = box.Items.Cast(Of Object)().First(Function(item) item.ToString().Contains(fileType))
                     ElseIf fileName IsNot Nothing Then
                         box.Text = fileName
                     End If
