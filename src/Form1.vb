@@ -219,7 +219,10 @@ Public Class Form1
                 Case 5 ' PNG
                     PictureBox1.Image.Save(filename, System.Drawing.Imaging.ImageFormat.Png)
                 Case 6 ' TIF
-                    PictureBox1.Image.Save(filename, System.Drawing.Imaging.ImageFormat.Tiff)
+                    ' libgdiplus cannot write an indexed (GIF) picture as TIFF, so a full-colour copy is saved.
+                    Using copy As New Bitmap(img)
+                        copy.Save(filename, System.Drawing.Imaging.ImageFormat.Tiff)
+                    End Using
             End Select
 
         End If

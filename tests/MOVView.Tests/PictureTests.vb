@@ -57,28 +57,35 @@ Public Class PictureTests
         End Using
     End Sub
 
+    ''' <summary>Right-click on the picture, "Save...", and the answer to the dialog.</summary>
+    Private Shared Sub SaveAs(form As Form1, fileName As String, fileType As String)
+        ' Mono's file dialog fails making thumbnails of the pictures where it opens: it opens in an
+        ' empty folder.
+        form.SaveFileDialog1.InitialDirectory = Path.GetDirectoryName(fileName)
+        Answer("Save", fileName, fileType)
+        form.ToolStripMenuItem5.PerformClick()
+    End Sub
+
     <Fact>
     Sub SaveWritesTheShownPictureAndAGifMovieOfTheSelectedFile()
         Dim movie = NewMovie()
-        Dim png = Path.Combine(NewFolder(), "still.png"), gif = Path.Combine(NewFolder(), "movie.gif")
+        Dim png = Path.Combine(NewFolder(), "still.png"), tif = Path.Combine(NewFolder(), "still.tif")
+        Dim gif = Path.Combine(NewFolder(), "movie.gif")
         Using form As New Form1
             form.Show()
             CallPrivate(form, "addFiles", New Object() {New String() {movie}})
             form.lstFiles.SelectedIndex = 0
 
-            ' Mono's file dialog fails making thumbnails of the pictures where it opens.
-            form.SaveFileDialog1.InitialDirectory = Path.GetDirectoryName(png)
-            Answer("Save", png, "Portable Network Graphics")
-            form.ToolStripMenuItem5.PerformClick()
-            form.SaveFileDialog1.InitialDirectory = Path.GetDirectoryName(gif)
-            Answer("Save", gif, "(movie)")
-            form.ToolStripMenuItem5.PerformClick()
             Assert.Same(form.ContextMenuStrip1, form.PictureBox1.ContextMenuStrip)
+            SaveAs(form, png, "Portable Network Graphics")
+            SaveAs(form, tif, "Tag Image File Format")
+            SaveAs(form, gif, "(movie)")
         End Using
 
-        Using still = Image.FromFile(png), animated = Image.FromFile(gif)
+        Using still = Image.FromFile(png), tiff = Image.FromFile(tif), animated = Image.FromFile(gif)
             Assert.Equal(ImageFormat.Png, still.RawFormat)
             Assert.Equal(New Size(64, 48), still.Size)
+            Assert.Equal(ImageFormat.Tiff, tiff.RawFormat)
             Assert.True(Frames(animated) > 1)
         End Using
     End Sub
