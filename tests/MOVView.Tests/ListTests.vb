@@ -47,14 +47,23 @@ Public Class ListTests
         Return folder
     End Function
 
+    ''' <summary>Scans folder for *.mov; duringScan runs at the scan's first message pump.</summary>
+    Private Shared Sub ScanForMovies(form As Form1, folder As String, Optional duringScan As Action = Nothing)
+        form.Show()
+        form.TextBox2.Text = "*.mov"
+        If duringScan IsNot Nothing Then
+            Soon(duringScan)
+            Threading.Thread.Sleep(50)
+        End If
+        CallPrivate(form, "LoadFilesFromFolder", folder)
+    End Sub
+
     <Fact>
     Sub FolderScanTakesSubfoldersAndFilterSkipsListedAndReleasesBusy()
         Dim folder = MovieTree()
         Using form As New Form1
-            form.Show()
-            form.TextBox2.Text = "*.mov"
             CallPrivate(form, "addFiles", New Object() {New String() {Path.Combine(folder, "two", "c.mov")}})
-            CallPrivate(form, "LoadFilesFromFolder", folder)
+            ScanForMovies(form, folder)
 
             Assert.Equal({"a.mov", "b.mov", "c.mov"}, form.lstFiles.Items.Cast(Of String)().OrderBy(Function(n) n))
             Assert.Equal(4, CType(GetField(form, "folderNames"), String()).Length)
@@ -68,15 +77,11 @@ Public Class ListTests
     Sub StopEndsTheScanAtTheNextSubfolder()
         Dim folder = MovieTree()
         Using form As New Form1
-            form.Show()
-            form.TextBox2.Text = "*.mov"
             Dim shownWhileRunning As Boolean
-            Soon(Sub()
-                     shownWhileRunning = form.ProgressBar1.Visible AndAlso form.btnStop.Enabled
-                     form.btnStop.PerformClick()
-                 End Sub)
-            Threading.Thread.Sleep(50)
-            CallPrivate(form, "LoadFilesFromFolder", folder)
+            ScanForMovies(form, folder, Sub()
+                                            shownWhileRunning = form.ProgressBar1.Visible AndAlso form.btnStop.Enabled
+                                            form.btnStop.PerformClick()
+                                        End Sub)
 
             Assert.True(shownWhileRunning)
             Assert.Equal({"a.mov"}, form.lstFiles.Items.Cast(Of String)())
@@ -118,25 +123,24 @@ Public Class ListTests
 
     <Fact>
     Sub ClosingWhenIdleSavesFolderAndFilter()
+        MySettings.Default.dirName = "/shown/folder"
         Dim form As New Form1
         form.Show()
+        MySettings.Default.dirName = ""
         form.TextBox2.Text = "*.avi"
         form.Close()
 
         Assert.True(form.IsDisposed)
         MySettings.Default.Reload()
         Assert.Equal("*.avi", MySettings.Default.filter)
+        Assert.Equal("/shown/folder", MySettings.Default.dirName)
     End Sub
 
     <Fact>
     Sub ClosingDuringAScanCancelsItAndKeepsTheWindow()
         Dim folder = MovieTree()
         Using form As New Form1
-            form.Show()
-            form.TextBox2.Text = "*.mov"
-            Soon(AddressOf form.Close)
-            Threading.Thread.Sleep(50)
-            CallPrivate(form, "LoadFilesFromFolder", folder)
+            ScanForMovies(form, folder, AddressOf form.Close)
 
             Assert.False(form.IsDisposed)
             Assert.True(form.Visible)
