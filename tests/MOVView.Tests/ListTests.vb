@@ -27,8 +27,8 @@ Public Class ListTests
         Dim folder = NewFolder()
         Dim a = Path.Combine(folder, "a.mov"), b = Path.Combine(folder, "sub", "b.mov")
         Using form As New Form1
-            CallPrivate(form, "addFiles", New Object() {New String() {a, b}})
-            CallPrivate(form, "addFiles", New Object() {New String() {b, a}})
+            AddFiles(form, a, b)
+            AddFiles(form, b, a)
 
             Assert.Equal({"a.mov", "b.mov"}, form.lstFiles.Items.Cast(Of String)())
             Assert.Equal({Nothing, a, b}, GetField(form, "folderNames"))
@@ -62,7 +62,7 @@ Public Class ListTests
     Sub FolderScanTakesSubfoldersAndFilterSkipsListedAndReleasesBusy()
         Dim folder = MovieTree()
         Using form As New Form1
-            CallPrivate(form, "addFiles", New Object() {New String() {Path.Combine(folder, "two", "c.mov")}})
+            AddFiles(form, Path.Combine(folder, "two", "c.mov"))
             ScanForMovies(form, folder)
 
             Assert.Equal({"a.mov", "b.mov", "c.mov"}, form.lstFiles.Items.Cast(Of String)().OrderBy(Function(n) n))
@@ -93,7 +93,7 @@ Public Class ListTests
     Sub ClearListEmptiesListArraysStatusAndPictureOnYes()
         Using form As New Form1
             form.Show()
-            CallPrivate(form, "addFiles", New Object() {New String() {"/m/a.mov", "/m/b.mov"}})
+            AddFiles(form, "/m/a.mov", "/m/b.mov")
             form.ToolStripStatusLabel1.Text = "/m/a.mov;  10"
             form.PictureBox1.Image = New Bitmap(2, 2)
 
@@ -113,7 +113,7 @@ Public Class ListTests
     Sub HoveringAnEntryShowsItsFolder()
         Using form As New Form1
             form.Show()
-            CallPrivate(form, "addFiles", New Object() {New String() {"/first/a.mov", "/second/b.mov"}})
+            AddFiles(form, "/first/a.mov", "/second/b.mov")
             Dim second = form.lstFiles.GetItemRectangle(1)
             CallPrivate(form, "lstFiles_MouseMove", form.lstFiles, New MouseEventArgs(MouseButtons.None, 0, second.X + 2, second.Y + 2, 0))
 

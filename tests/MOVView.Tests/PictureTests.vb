@@ -25,7 +25,7 @@ Public Class PictureTests
         File.WriteAllText(notes, "12345")
         Using form As New Form1
             form.Show()
-            CallPrivate(form, "addFiles", New Object() {New String() {movie, notes}})
+            AddFiles(form, movie, notes)
 
             form.lstFiles.SelectedIndex = 0
             Assert.True(Frames(form.PictureBox1.Image) > 1)
@@ -44,7 +44,7 @@ Public Class PictureTests
         File.WriteAllText(broken, "not a movie")
         Using form As New Form1
             form.Show()
-            CallPrivate(form, "addFiles", New Object() {New String() {Path.Combine(folder, "gone.mov"), broken}})
+            AddFiles(form, Path.Combine(folder, "gone.mov"), broken)
 
             Answer("OK")
             form.lstFiles.SelectedIndex = 0
@@ -73,7 +73,7 @@ Public Class PictureTests
         Dim gif = Path.Combine(NewFolder(), "movie.gif")
         Using form As New Form1
             form.Show()
-            CallPrivate(form, "addFiles", New Object() {New String() {movie}})
+            AddFiles(form, movie)
             form.lstFiles.SelectedIndex = 0
 
             Assert.Same(form.ContextMenuStrip1, form.PictureBox1.ContextMenuStrip)

@@ -16,6 +16,11 @@ Module Reach
         GetType(Form1).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, args)
     End Sub
 
+    ''' <summary>Form1.addFiles, which both add buttons hand their files to.</summary>
+    Sub AddFiles(form As Form1, ParamArray fileNames() As String)
+        CallPrivate(form, "addFiles", New Object() {fileNames})
+    End Sub
+
     Function NewFolder() As String
         Dim folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
         Directory.CreateDirectory(folder)
