@@ -190,6 +190,7 @@ Public Class Form1
                             P.StartInfo.FileName = Application.StartupPath & "\FLI2GIF.exe"
                             P.StartInfo.CreateNoWindow = True
                             P.StartInfo.UseShellExecute = False
+                            P.StartInfo.WorkingDirectory = Application.StartupPath
                             P.StartInfo.Arguments = "/np temp" & numMOV.ToString & ".fli temp" & numMOV.ToString & ".gif"
                             If P.Start = False Then ' failed to start.
                             End If
@@ -242,9 +243,12 @@ Public Class Form1
         isBusy = True
         ' isProcessed stays True only while StartProcessing runs.
         isProcessed = True
-        Call StartProcessing()
-        isProcessed = False
-        isBusy = False
+        Try
+            Call StartProcessing()
+        Finally
+            isProcessed = False
+            isBusy = False
+        End Try
 
     End Sub
 
@@ -267,7 +271,9 @@ Public Class Form1
             Return
         End If
         Me.Cursor = Cursors.WaitCursor
+        Dim oldImage As Image = PictureBox1.Image
         PictureBox1.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         ToolStripStatusLabel1.Text = ""
         ' Lets the cleared picture, status text and wait cursor paint before the blocking
         ' conversion.
@@ -285,8 +291,8 @@ Public Class Form1
                 P.StartInfo.FileName = Application.StartupPath & "\ffmpeg.exe"
                 P.StartInfo.CreateNoWindow = True
                 P.StartInfo.UseShellExecute = False
-                ' Bare file names here are resolved against the working directory. They point at
-                ' the copies only while that directory is the startup folder.
+                ' The bare file names here are resolved against the startup folder, where the copies are.
+                P.StartInfo.WorkingDirectory = Application.StartupPath
                 P.StartInfo.Arguments = "-i tempa" & numMOV.ToString & ".mov tempa" & numMOV.ToString & ".gif"
                 If P.Start = False Then ' failed to start.
                 End If
@@ -433,7 +439,7 @@ Public Class Form1
 
         ' "temp*" also matches the "tempa" preview files. Passing False keeps the startup folder
         ' itself.
-        Call DeleteFilesAndDirectory(cd, New String() {"temp*.gif", "temp*.mov"}, False)
+        Call DeleteFilesAndDirectory(cd, New String() {"temp*.gif", "temp*.mov", "temp*.fli"}, False)
 
     End Sub
 

@@ -4,6 +4,21 @@ Imports System.Drawing.Imaging
 
 ''' <summary>The picture jobs: preview, saving the picture or a GIF movie, and Help.</summary>
 Public Class PictureTests
+    Implements IDisposable
+
+    ''' <summary>
+    ''' Each test runs in another folder than the program's, as after a start from elsewhere or a file
+    ''' dialog that moved the current folder.
+    ''' </summary>
+    Private ReadOnly startFolder As String = Environment.CurrentDirectory
+
+    Sub New()
+        Environment.CurrentDirectory = NewFolder()
+    End Sub
+
+    Sub Dispose() Implements IDisposable.Dispose
+        Environment.CurrentDirectory = startFolder
+    End Sub
 
     ''' <summary>Makes a one-second 64x48 movie with ffmpeg's test source.</summary>
     Private Shared Function NewMovie() As String
@@ -45,6 +60,10 @@ Public Class PictureTests
         Using form As New Form1
             form.Show()
             AddFiles(form, Path.Combine(folder, "gone.mov"), broken)
+            ' A file that another program holds open fails, and the list still answers afterwards.
+            Using locked = File.Open(broken, FileMode.Open, FileAccess.Read, FileShare.None)
+                Assert.ThrowsAny(Of IOException)(Sub() form.lstFiles.SelectedIndex = 1)
+            End Using
 
             Answer("OK")
             form.lstFiles.SelectedIndex = 0
