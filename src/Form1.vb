@@ -279,13 +279,13 @@ Public Class Form1
         ' conversion.
         Application.DoEvents()
         Dim fileInfo As New FileInfo(fileName)
-        Dim fileTypeA As String = fileInfo.Extension.ToLower().TrimStart("."c)
+        Dim fileType As String = fileInfo.Extension.ToLower().TrimStart("."c)
         Dim fileSize As Long = fileInfo.Length
         Dim fileContent As String = File.ReadAllText(fileName)
         Dim fileContentBinary As Byte() = File.ReadAllBytes(fileName)
         ' Only .mov files are converted for preview. Other files only get their path and size
         ' shown.
-        If fileTypeA = "mov" Then
+        If fileType = "mov" Then
             FileCopy(fileName, Application.StartupPath & "\tempa" & numMOV.ToString & ".mov")
             Using P As New System.Diagnostics.Process
                 P.StartInfo.FileName = Application.StartupPath & "\ffmpeg.exe"
