@@ -329,7 +329,7 @@ Public Class Form1
     ''' <summary>
     ''' Appends files not already listed. The check compares full path strings exactly.
     ''' </summary>
-    Private Sub addFiles(ByVal TfileNames() As String)
+    Private Sub addFiles(ByVal fileNames() As String)
 
         Dim found As Boolean
         Dim fileN As String
@@ -339,7 +339,7 @@ Public Class Form1
         Try
             lineN = lstFiles.Items.Count
             ' Loop through the string array and add each line to the listbox.
-            For Each fileN In TfileNames
+            For Each fileN In fileNames
                 found = folderNames.Contains(fileN)
                 If found <> True Then
 
