@@ -10,7 +10,7 @@ Public Class Form1
 
     Private isBusy As Boolean ' Flag to track whether a heavy loading operation is in progress
     Private isCancelled As Boolean ' Flag to track whether the process was canceled
-    Private isProcessed As Boolean
+    Private isProcessing As Boolean
     Dim dirName2, filter2 As String
     Dim folderNames() As String = Array.Empty(Of String)()
     Dim folderNames2() As String = Array.Empty(Of String)()
@@ -105,7 +105,7 @@ Public Class Form1
     Private Sub btnStop_Click(sender As Object, e As EventArgs) Handles btnStop.Click
 
         isCancelled = True
-        If isProcessed Then btnStop.Enabled = False
+        If isProcessing Then btnStop.Enabled = False
         ProgressBar1.Visible = False
         btnStop.Enabled = False
 
@@ -241,12 +241,12 @@ Public Class Form1
         End If
 
         isBusy = True
-        ' isProcessed stays True only while StartProcessing runs.
-        isProcessed = True
+        ' isProcessing stays True only while StartProcessing runs.
+        isProcessing = True
         Try
             Call StartProcessing()
         Finally
-            isProcessed = False
+            isProcessing = False
             isBusy = False
         End Try
 
